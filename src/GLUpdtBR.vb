@@ -1,0 +1,94 @@
+Imports System.Data
+Imports MySql.Data.MySqlClient
+Imports System.Globalization
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class GLUpdtBR
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Try/Finally makes the base Dispose run even when releasing the component list throws.
+        Try
+            ' Components are released only on an explicit Dispose. The container can be Nothing
+            ' when the form has no components that need it.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cancuser As System.Windows.Forms.TextBox
+    Friend WithEvents cancdate As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents updtuser As System.Windows.Forms.TextBox
+    Friend WithEvents updtdate As System.Windows.Forms.TextBox
+    Friend WithEvents entruser As System.Windows.Forms.TextBox
+    Friend WithEvents entrdate As System.Windows.Forms.TextBox
+    Friend WithEvents isposted As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdCopy As System.Windows.Forms.ToolStripButton
+
+    ''' <summary>
+    ''' VariantType is an enumeration, so these fields hold its integral values rather than
+    ''' Variants. Each starts at the zero member until assigned.
+    ''' </summary>
+    Private ActiInit As VariantType
+    Private CurRec As VariantType
+    Private AddMode As VariantType
+    Private misErrors As VariantType
+    Private mQuery As String
+    Private MaxCode As VariantType
+    Private CurrCode As VariantType
+    ''' <summary>
+    ''' Starts at 0 until set.
+    ''' </summary>
+    Private mtranno As Integer
+    ''' <summary>
+    ''' Stays Nothing until a table is assigned, so reading it before then fails.
+    ''' </summary>
+    Private dtFindHelpData As DataTable
+    Private mFindQuery, mFindCond As String
+    Private mErrMessage As String
+    ''' <summary>
+    ''' Defaults to Date.MinValue until assigned.
+    ''' </summary>
+    Private mCurrDate As Date
+    Private mCorrCode As String
+
+    ''' <summary>
+    ''' These permission flags default to False, so every action counts as not allowed until they
+    ''' are set.
+    ''' </summary>
+    Private AlowAdd As Boolean
+    Private AlowEdt As Boolean
+    Private AlowDel As Boolean
+    Private AlowPrnt As Boolean
+
+    ''' <summary>
+    ''' Starts as an empty string rather than Nothing, so it can be concatenated or trimmed before
+    ''' it is first assigned.
+    ''' </summary>
+    Private sPCtrCode As String = ""
+    ''' <summary>
+    ''' A fixed culture, so number and date text built or parsed with it does not change with the
+    ''' machine's regional settings.
+    ''' </summary>
+    Private ci As CultureInfo = CultureInfo.CreateSpecificCulture("en-US")
+
+    ''' <summary>
+    ''' The controls above are Nothing until InitializeComponent runs, so it has to stay the first
+    ''' statement here.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class
