@@ -226,8 +226,8 @@ Partial Public Class GLUpdtBR
         FindGrid.DataSource = dtFindHelpData.DefaultView
 
         With FindGrid
-            .Columns("vochdate").Width = 75
-            .Columns("vochdate").HeaderText = "Date"
+            .Columns("VochDate").Width = 75
+            .Columns("VochDate").HeaderText = "Date"
             .Columns("VochType").Width = 75
             .Columns("VochType").HeaderText = "Type"
             .Columns("VochNo").Width = 75
@@ -246,7 +246,7 @@ Partial Public Class GLUpdtBR
             .Columns("Credit").HeaderText = "Credit"
         End With
 
-        With FindGrid.Columns("debit")
+        With FindGrid.Columns("Debit")
             .ValueType = GetType(Double)
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .DefaultCellStyle.FormatProvider = ci

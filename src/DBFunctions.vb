@@ -1,0 +1,49 @@
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Database access of the screen. Every call goes to MySQL (or MariaDB) through MySql.Data.
+''' </summary>
+Public Module DBFunctions
+    Public dsnCompType As String = "MYSQL"
+    Public dsnCompStr As String = ""
+    ''' <summary>The format of a date literal in SQL.</summary>
+    Public sDtQuery As String = "yyyy-MM-dd"
+
+    ''' <summary>Runs a query; args are bound in order to @p0, @p1, ...</summary>
+    Public Function getdata(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String, ByVal ParamArray args() As Object) As DataTable
+        Dim dt As New DataTable
+        Using cn As New MySqlConnection(sDsn), cmd As New MySqlCommand(sQuery, cn)
+            For i As Integer = 0 To args.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, args(i))
+            Next
+            Using da As New MySqlDataAdapter(cmd)
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>Runs one or more ;-separated statements. Returns "" on success, else the error text.</summary>
+    Public Function exec_sql(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String) As String
+        Try
+            Using cn As New MySqlConnection(sDsn), cmd As New MySqlCommand(sQuery, cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
+    End Function
+
+    ''' <summary>The first column of the first row as text, "" when there is none.</summary>
+    Public Function getitem(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String, ByVal ParamArray args() As Object) As String
+        Dim dt As DataTable = getdata(sType, sDsn, sQuery, args)
+        If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)(0)) Then Return ""
+        Return Convert.ToString(dt.Rows(0)(0), Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    Public Function check_tranexist(ByVal sType As String, ByVal sDsn As String, ByVal sTable As String, ByVal sWhere As String) As Boolean
+        Return Val(getitem(sType, sDsn, "select count(*) from " & sTable & " where " & sWhere)) > 0
+    End Function
+End Module
