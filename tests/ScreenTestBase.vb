@@ -110,14 +110,14 @@ Public MustInherit Class ScreenTestBase
             New Object() {New DataGridViewCellEventArgs(g.Columns(column).Index, row)})
     End Sub
 
-    Protected Function Query(ByVal sql As String) As DataTable
-        Return getdata(dsnCompType, dsnCompStr, sql)
+    Protected Function Query(ByVal sql As String, ParamArray args() As Object) As DataTable
+        Return getdata(dsnCompType, dsnCompStr, sql, args)
     End Function
 
     ''' <summary>The voucher's gltran lines as "acctcode drcrtype amount", tranno order.</summary>
     Protected Function Lines(ByVal vochtype As String, ByVal vochno As String) As String()
-        Return Query("select acctcode,drcrtype,amount from gltran where vochtype='" & vochtype &
-                     "' and vochno='" & vochno & "' order by tranno,acctcode").Rows.Cast(Of DataRow).
+        Return Query("select acctcode,drcrtype,amount from gltran where vochtype=@p0 and vochno=@p1 " &
+                     "order by tranno,acctcode", vochtype, vochno).Rows.Cast(Of DataRow).
             Select(Function(r) CStr(r(0) & " " & r(1) & " " & Format(r(2), "0.00"))).ToArray
     End Function
 End Class

@@ -88,7 +88,7 @@ Public Class VoucherScreenTests
     <Test> Public Sub Delete_AfterYesCancelsEverywhere_AfterNoChangesNothing()
         Dim f = Open("BR")
         Dim no = SaveNew(f, Dec1, "4001", "100")
-        exec_sql(dsnCompType, dsnCompStr, "insert into gltranlink values (1,'BR','" & no & "',0)")
+        Query("insert into gltranlink values (1,'BR',@p0,0)", no)
         Dim said = Answer(Sub() f.cmdDel.PerformClick(), "No")
         Assert.AreEqual("Are You Sure, Delete this document ?", said(0))
         Assert.AreEqual("0", Query("select iscancel from glmast").Rows(0)(0).ToString)
@@ -97,7 +97,7 @@ Public Class VoucherScreenTests
         Assert.AreEqual("Document Cancelled Seccessfully!", said(1))
         Assert.AreEqual("1 TESTER", Query("select concat(iscancel,' ',cancuser) from glmast").Rows(0)(0))
         Assert.AreEqual(0, Query("select * from gltran where iscancel<>1").Rows.Count)
-        Assert.AreEqual(0, Query("select * from gltranlink where iscancel<>1").Rows.Count)
+        Assert.AreEqual({"1"}, Query("select iscancel from gltranlink").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
 
         Dim again = Open("BR")
         Assert.AreEqual(no, again.vochno.Text)
