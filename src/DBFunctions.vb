@@ -23,18 +23,51 @@ Public Module DBFunctions
         Return dt
     End Function
 
-    ''' <summary>Runs one or more ;-separated statements. Returns "" on success, else the error text.</summary>
-    Public Function exec_sql(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String) As String
+    ''' <summary>The transaction that BeginTrans opened, or Nothing.</summary>
+    Private tran As MySqlTransaction
+
+    ''' <summary>
+    ''' Runs one or more ;-separated statements; args are bound in order to @p0, @p1, ... Returns
+    ''' "" on success, else the error text. Inside BeginTrans it runs in that transaction, and a
+    ''' failure rolls the whole transaction back.
+    ''' </summary>
+    Public Function exec_sql(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String, ByVal ParamArray args() As Object) As String
+        Dim cn As MySqlConnection = If(tran Is Nothing, New MySqlConnection(sDsn), tran.Connection)
         Try
-            Using cn As New MySqlConnection(sDsn), cmd As New MySqlCommand(sQuery, cn)
-                cn.Open()
+            Using cmd As New MySqlCommand(sQuery, cn, tran)
+                For i As Integer = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, args(i))
+                Next
+                If tran Is Nothing Then cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
             Return ""
         Catch ex As Exception
+            If tran IsNot Nothing Then
+                tran.Rollback()
+                tran = Nothing
+            End If
             Return ex.Message
+        Finally
+            If tran Is Nothing Then cn.Dispose()
         End Try
     End Function
+
+    ''' <summary>Opens a transaction that the following exec_sql calls share until CommitTrans.</summary>
+    Public Sub BeginTrans(ByVal sType As String, ByVal sDsn As String)
+        Dim cn As New MySqlConnection(sDsn)
+        cn.Open()
+        tran = cn.BeginTransaction()
+    End Sub
+
+    ''' <summary>Commits the open transaction, unless a failed exec_sql has rolled it back.</summary>
+    Public Sub CommitTrans()
+        If tran Is Nothing Then Exit Sub
+        Dim cn As MySqlConnection = tran.Connection
+        tran.Commit()
+        tran = Nothing
+        cn.Dispose()
+    End Sub
 
     ''' <summary>The first column of the first row as text, "" when there is none.</summary>
     Public Function getitem(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String, ByVal ParamArray args() As Object) As String

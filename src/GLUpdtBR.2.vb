@@ -43,7 +43,7 @@ Partial Public Class GLUpdtBR
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "'," & _
                      "'" & Trim(vochno.Text) & "',"
             mQuery = mQuery & "0,'','','" & sUserId & "','" & _
-                               Format(Now, "yyyyMMdd hh:mm") & "'"
+                               Format(Now, "yyyyMMdd HH:mm") & "'"
             mQuery = mQuery & ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) <= 0 Then
@@ -58,18 +58,18 @@ Partial Public Class GLUpdtBR
             mQuery = "Update glmast Set "
 
             mQuery = mQuery & "vochdate='" & Format(vochdate.Value, sDtQuery).ToString & "',"
-            mQuery = mQuery & "corrcode='" & corrcode.Text & "',"
-            mQuery = mQuery & "cheqno='" & cheqno.Text & "',"
+            mQuery = mQuery & "corrcode=@p0,"
+            mQuery = mQuery & "cheqno=@p1,"
             mQuery = mQuery & "cheqdate='" & Format(cheqdate.Value, sDtQuery) & "',"
-            mQuery = mQuery & "cheqdrwn='" & cheqdrwn.Text & "',"
+            mQuery = mQuery & "cheqdrwn=@p2,"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
-            mQuery = mQuery & "updtuser='" & sUserId & "',"
-            mQuery = mQuery & "updtdate='" & Format(Now, "yyyyMMdd hh:mm") & "' "
+            mQuery = mQuery & "updtuser=@p3,"
+            mQuery = mQuery & "updtdate='" & Format(Now, "yyyyMMdd HH:mm") & "' "
 
             mQuery = mQuery & "where brancode=" & Val(brancode.Text) & " and  " & _
-                   "vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
+                   "vochtype=@p4 and vochno=@p5 "
 
-            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, corrcode.Text, cheqno.Text, cheqdrwn.Text, sUserId, vochtype.Text, vochno.Text)
             If Len(Trim(mErrMessage)) > 0 Then
                 MsgBox(mQuery & " - " & mErrMessage)
                 Exit Sub
@@ -81,6 +81,11 @@ Partial Public Class GLUpdtBR
         Dim mynarration As String = ""
         Dim myamtcr As Double = 0
         Dim myamtdr As Double = 0
+        Dim myargs As New List(Of Object)
+        Dim bind = Function(value As Object) As String
+                       myargs.Add(value)
+                       Return "@p" & (myargs.Count - 1)
+                   End Function
         If Len(Trim(mErrMessage)) <= 0 Then
             mtranno = 0
             For nRow As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -114,9 +119,9 @@ Partial Public Class GLUpdtBR
                     myaddqry = myaddqry & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "','" & vochno.Text & "'," & mtranno & ","
                     myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery).ToString & "',"
 
-                    myaddqry = myaddqry & "'" & DataGridView1.Rows(nRow).Cells("acctcode").Value & "',"
-                    myaddqry = myaddqry & "'" & Trim(Replace(DataGridView1.Rows(nRow).Cells("refno").Value, "'", "")) & "',"
-                    myaddqry = myaddqry & "'" & Trim(Replace(DataGridView1.Rows(nRow).Cells("remarks").Value, "'", "")) & "',"
+                    myaddqry = myaddqry & bind(DataGridView1.Rows(nRow).Cells("acctcode").Value) & ","
+                    myaddqry = myaddqry & bind(Trim(Replace(DataGridView1.Rows(nRow).Cells("refno").Value, "'", ""))) & ","
+                    myaddqry = myaddqry & bind(Trim(Replace(DataGridView1.Rows(nRow).Cells("remarks").Value, "'", ""))) & ","
 
                     myaddqry = myaddqry & "" & Math.Abs(multamt) & ","
                     If multamt >= 0 Then
@@ -126,7 +131,7 @@ Partial Public Class GLUpdtBR
                         myaddqry = myaddqry & "'C',-1,"
                         myaddqry = myaddqry & "0," & Math.Abs(multamt) & ","
                     End If
-                    myaddqry = myaddqry & "'" & corrcode.Text & "',"
+                    myaddqry = myaddqry & bind(corrcode.Text) & ","
 
                     myaddqry = myaddqry & "0);"
 
@@ -156,9 +161,9 @@ Partial Public Class GLUpdtBR
                                "iscancel) "
                 myaddqry = myaddqry & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "','" & vochno.Text & "'," & mtranno & ","
                 myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery).ToString & "',"
-                myaddqry = myaddqry & "'" & corrcode.Text & "',"
+                myaddqry = myaddqry & bind(corrcode.Text) & ","
                 myaddqry = myaddqry & "'" & vochno.Text & "',"
-                myaddqry = myaddqry & "'" & Trim(Replace(mynarration, "'", "")) & "',"
+                myaddqry = myaddqry & bind(Trim(Replace(mynarration, "'", ""))) & ","
                 myaddqry = myaddqry & "" & Math.Abs(myamtdr - myamtcr) & ","
                 If myamtdr >= myamtcr Then
                     myaddqry = myaddqry & "'C',-1,"
@@ -176,6 +181,7 @@ Partial Public Class GLUpdtBR
         End If
 
         If Len(Trim(myaddqry)) > 0 Then
+            BeginTrans(dsnCompType, dsnCompStr)
             mQuery = "update gltran set iscancel=1 "
             mQuery = mQuery & "Where brancode=" & Val(brancode.Text) & " and  " & _
                   "vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
@@ -187,7 +193,7 @@ Partial Public Class GLUpdtBR
             End If
 
             If Len(Trim(mErrMessage)) <= 0 Then
-                mErrMessage = exec_sql(dsnCompType, dsnCompStr, myaddqry)
+                mErrMessage = exec_sql(dsnCompType, dsnCompStr, myaddqry, myargs.ToArray)
                 If Len(Trim(mErrMessage)) > 0 Then
                     MsgBox(myaddqry & " - " & mErrMessage)
                     Exit Sub
@@ -205,6 +211,7 @@ Partial Public Class GLUpdtBR
                     Exit Sub
                 End If
             End If
+            CommitTrans()
         End If
 
         If Len(Trim(mErrMessage)) <= 0 Then
@@ -272,8 +279,8 @@ Partial Public Class GLUpdtBR
 
         Dim dt As DataTable, mVanshNo As String = ""
         mQuery = "select max(vochno) as vochno From glmast Where brancode=" & Val(brancode.Text) & " and  " & _
-                 "vochtype='" & vochtype.Text & "' and vochno<'" & vochno.Text & "' "
-        dt = getdata(dsnCompType, dsnCompStr, mQuery)
+                 "vochtype=@p0 and vochno<@p1 "
+        dt = getdata(dsnCompType, dsnCompStr, mQuery, vochtype.Text, vochno.Text)
         If dt.Rows.Count <= 0 Then
             Exit Sub
         Else
@@ -295,8 +302,8 @@ Partial Public Class GLUpdtBR
 
         Dim dt As DataTable, mVanshNo As String = ""
         mQuery = "select min(vochno) as vochno From glmast Where brancode=" & Val(brancode.Text) & " and  " & _
-                 "vochtype='" & vochtype.Text & "' and vochno>'" & vochno.Text & "' "
-        dt = getdata(dsnCompType, dsnCompStr, mQuery)
+                 "vochtype=@p0 and vochno>@p1 "
+        dt = getdata(dsnCompType, dsnCompStr, mQuery, vochtype.Text, vochno.Text)
         If dt.Rows.Count <= 0 Then
             Exit Sub
         Else
@@ -337,9 +344,8 @@ Partial Public Class GLUpdtBR
         If Not Len(Trim(corrcode.Text)) = 0 Then
             Dim dt As DataTable
 
-            mQuery = "Select * from glaccts where brancode=" & Val(brancode.Text) & " and acctcode='" & _
-            corrcode.Text & "' "
-            dt = getdata(dsnCompType, dsnCompStr, mQuery)
+            mQuery = "Select * from glaccts where brancode=" & Val(brancode.Text) & " and acctcode=@p0 "
+            dt = getdata(dsnCompType, dsnCompStr, mQuery, corrcode.Text)
             If dt.Rows.Count >= 1 Then
                 corrdesc.Text = IIf(IsDBNull(dt.Rows(0).Item("acctdesc")), "", dt.Rows(0).Item("acctdesc"))
                 If Val(dt.Rows(0).Item("ctrldetl")) <= 1 Then

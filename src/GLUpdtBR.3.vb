@@ -349,6 +349,7 @@ Partial Public Class GLUpdtBR
                 SelectPickDate = False
                 Dim F As New ADPickDate
                 F.ShowDialog()
+                F.Dispose()
                 If SelectPickDate = True Then
                     ' The picked date is stored as an 8-digit year-month-day string, not as a Date
                     ' value.
@@ -367,8 +368,8 @@ Partial Public Class GLUpdtBR
                 dr.Cells.Item("projcode").Value = HelpModule.HelpShow("projcode", Me.Name, "", "projcode", "")
                 mQuery = "Select * from glprojects "
                 mQuery &= "where (iscancel is null or iscancel<=0) "
-                mQuery &= "and projcode=" & Val(DataGridView1.CurrentRow.Cells.Item("projcode").Value) & " "
-                ds = getdata(dsnCompType, dsnCompStr, mQuery)
+                mQuery &= "and brancode=" & Val(brancode.Text) & " and projcode=@p0 "
+                ds = getdata(dsnCompType, dsnCompStr, mQuery, DataGridView1.CurrentRow.Cells.Item("projcode").Value & "")
                 mErrMessage = " "
                 If ds.Rows.Count <= 0 Then
                     If Len(Trim(DataGridView1.CurrentRow.Cells.Item("projcode").Value)) > 0 Then

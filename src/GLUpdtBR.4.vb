@@ -69,6 +69,7 @@ Partial Public Class GLUpdtBR
                                 Dim f2 As New ADPickDate
                                 With f2
                                     .ShowDialog()
+                                    .Dispose()
                                 End With
                                 f2 = Nothing
                                 If SelectPickDate = True Then
@@ -125,10 +126,9 @@ Partial Public Class GLUpdtBR
                     End If
                 ElseIf UCase(.Columns(.CurrentCell.ColumnIndex).Name) = "PROJCODE" Then
                     mQuery = "Select * from glprojects "
-                    ' The project code is compared as a number, so non-numeric text becomes 0
-                    ' through Val.
-                    mQuery = mQuery & "where (iscancel is null or iscancel<=0) and projcode=" & Val(DataGridView1.CurrentRow.Cells("projcode").Value) & " "
-                    prj = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
+                    ' The project code is compared as text within the branch.
+                    mQuery = mQuery & "where (iscancel is null or iscancel<=0) and brancode=" & Val(brancode.Text) & " and projcode=@p0 "
+                    prj = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, DataGridView1.CurrentRow.Cells("projcode").Value & "")
 
                     mErrMessage = " "
                     If prj.Rows.Count <= 0 Then
@@ -320,6 +320,7 @@ Partial Public Class GLUpdtBR
         With f2
             .WebBrowser1.DocumentText = htmlstring
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 

@@ -1,5 +1,6 @@
 Imports MySql.Data.MySqlClient
 Imports System.Text
+Imports System.Net
 Imports itextsharp.text
 Imports itextsharp.text.pdf
 Imports iTextSharp.text.html
@@ -139,21 +140,21 @@ Partial Public Class GLUpdtBR
         If IsDBNull(DataGridView1.Rows(jjj).Cells("acctdesc").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("acctdesc").Value)
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("acctdesc").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         If IsDBNull(DataGridView1.Rows(jjj).Cells("refno").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("refno").Value)
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("refno").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         If IsDBNull(DataGridView1.Rows(jjj).Cells("remarks").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("remarks").Value)
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("remarks").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")

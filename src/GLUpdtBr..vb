@@ -178,9 +178,9 @@ Partial Public Class GLUpdtBR
             AddMode = 0
 
 
-            mQuery = "Select vochtype,vochno,vochdate From glmast where brancode=" & Val(brancode.Text) & " and vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
+            mQuery = "Select vochtype,vochno,vochdate From glmast where brancode=" & Val(brancode.Text) & " and vochtype=@p0 and vochno=@p1 "
             Dim dtbl As DataTable
-            dtbl = getdata(dsnCompType, dsnCompStr, mQuery)
+            dtbl = getdata(dsnCompType, dsnCompStr, mQuery, vochtype.Text, vochno.Text)
 
 
             If dtbl.Rows.Count >= 1 Then
@@ -289,8 +289,8 @@ Partial Public Class GLUpdtBR
         corrdesc.Text = ""
         If Len(Trim(corrcode.Text)) <> 0 Then
 
-            mQuery = "Select * from glaccts where brancode=" & Val(brancode.Text) & " and acctcode='" & corrcode.Text & "' "
-            dtbldet = getdata(dsnCompType, dsnCompStr, mQuery)
+            mQuery = "Select * from glaccts where brancode=" & Val(brancode.Text) & " and acctcode=@p0 "
+            dtbldet = getdata(dsnCompType, dsnCompStr, mQuery, corrcode.Text)
             If dtbldet.Rows.Count >= 1 Then
 
                 corrdesc.Text = IIf(IsDBNull(dtbldet.Rows(0)("acctdesc")), "", dtbldet.Rows(0)("acctdesc"))
@@ -444,10 +444,11 @@ Partial Public Class GLUpdtBR
 
                 mErrMessage = ""
 
+                BeginTrans(dsnCompType, dsnCompStr)
                 mQuery = "Update glmast set "
                 mQuery = mQuery & "iscancel=1,"
                 mQuery = mQuery & "cancuser='" & sUserId & "',"
-                mQuery = mQuery & "cancdate='" & Format(Now, "yyyyMMdd hhmm") & "' "
+                mQuery = mQuery & "cancdate='" & Format(Now, "yyyyMMdd HHmm") & "' "
 
                 mQuery = mQuery & "Where brancode=" & Val(brancode.Text) & " and  vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' "
 
@@ -471,7 +472,7 @@ Partial Public Class GLUpdtBR
                     mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
 
                 End If
-
+                CommitTrans()
 
                 If Len(Trim(mErrMessage)) > 0 Then
 

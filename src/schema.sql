@@ -29,9 +29,9 @@ create table glmast (
   cheqdrwn varchar(100),
   iscancel int,
   cancuser varchar(20),
-  cancdate varchar(20),    -- text: 'yyyyMMdd hhmm' or ''
+  cancdate varchar(20),    -- text: 'yyyyMMdd HHmm' or ''
   entruser varchar(20),
-  entrdate varchar(20),    -- text: 'yyyyMMdd hh:mm'
+  entrdate varchar(20),    -- text: 'yyyyMMdd HH:mm'
   updtuser varchar(20),
   updtdate varchar(20),
   primary key (brancode, vochtype, vochno)

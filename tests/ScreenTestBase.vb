@@ -18,7 +18,7 @@ Public MustInherit Class ScreenTestBase
             "update adsetup set bankcode='1001', pctrcode=''; " &
             "insert into glaccts (brancode,acctcode,acctdesc,ctrldetl) values " &
             "(1,'1001','Main Bank Account',2),(1,'4001','Sales Income',2),(1,'4002','Other Income',2)," &
-            "(1,'1000','Bank Accounts Control',1),(2,'1001','Branch Two Bank',2),(2,'4001','Branch Two Sales',2)"))
+            "(1,'1000','Bank Accounts Control',1),(1,'4''9','Quoted Account',2),(2,'1001','Branch Two Bank',2),(2,'4001','Branch Two Sales',2)"))
     End Sub
 
     <TearDown> Public Sub CloseForms()
@@ -72,18 +72,20 @@ Public MustInherit Class ScreenTestBase
 
     ''' <summary>
     ''' Runs the action while a timer answers each window that opens, in turn, by the given
-    ''' button text ("" closes it) or by an Action(Of Form); returns what the message boxes said.
+    ''' button text ("" closes it) or by an Action(Of Form), and closes any window past those;
+    ''' returns what the message boxes said.
     ''' </summary>
     Protected Function Answer(ByVal action As Action, ParamArray answers() As Object) As List(Of String)
         Dim said As New List(Of String), n = 0
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim w = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(o) o.Modal)
-                               If w Is Nothing OrElse n >= answers.Length Then Exit Sub
+                               If w Is Nothing Then Exit Sub
                                Dim fld = w.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                said.Add(If(fld Is Nothing, w.GetType.Name, CStr(fld.GetValue(w))))
-                               Dim act = TryCast(answers(n), Action(Of Form))
-                               Dim b = w.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = CStr(If(act Is Nothing, answers(n), "")))
+                               Dim reply = If(n < answers.Length, answers(n), "")
+                               Dim act = TryCast(reply, Action(Of Form))
+                               Dim b = w.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = CStr(If(act Is Nothing, reply, "")))
                                n += 1
                                If act IsNot Nothing Then
                                    act(w)

@@ -59,11 +59,21 @@ Public Class VoucherScreenTests
         sUserId = "EDITOR"
         f.cmdEdt.PerformClick()
         TypeCell(f, 0, "amount", "80")
-        f.cmdSav.PerformClick()
+        AddLine(f, "4'9", "quoted", "20")
+        f.cheqno.Text = "CH'1"
+        f.cheqdrwn.Text = "O'Neil"
+        Answer(Sub() f.cmdSav.PerformClick())
         Assert.AreEqual(no, f.vochno.Text)
-        Assert.AreEqual({"1001 D 80.00", "4001 C 80.00"}, Lines("BR", no))
-        Assert.AreEqual("EDITOR", Query("select updtuser from glmast").Rows(0)(0))
+        Assert.AreEqual({"1001 D 100.00", "4001 C 80.00", "4'9 C 20.00"}, Lines("BR", no))
+        Assert.AreEqual({"EDITOR", "CH'1", "O'Neil"}, Query("select updtuser,cheqno,cheqdrwn from glmast").Rows(0).ItemArray)
         Assert.AreEqual("EDITOR", f.updtuser.Text)
+
+        f.cmdEdt.PerformClick()
+        AddLine(f, "4001000000000000", "code too long", "5")
+        StringAssert.Contains("Data too long", Answer(Sub() f.cmdSav.PerformClick(), "OK")(0))
+        Assert.AreEqual({"1001 D 100.00", "4001 C 80.00", "4'9 C 20.00"}, Lines("BR", no))
+        Assert.AreEqual(0, Query("select * from gltran where iscancel<>0").Rows.Count)
+        f.cmdRev.PerformClick()
     End Sub
 
     <Test> Public Sub Undo_LeavesEditOrAddModeAndShowsStoredVoucher()
@@ -93,9 +103,20 @@ Public Class VoucherScreenTests
         Assert.AreEqual("Are You Sure, Delete this document ?", said(0))
         Assert.AreEqual("0", Query("select iscancel from glmast").Rows(0)(0).ToString)
 
+        Query("rename table gltranlink to gltranlink_off")
+        Try
+            said = Answer(Sub() f.cmdDel.PerformClick(), "Yes", "OK")
+        Finally
+            Query("rename table gltranlink_off to gltranlink")
+        End Try
+        StringAssert.StartsWith("Cancellation Failed", said(1))
+        Assert.AreEqual(0, Query("select vochno from glmast where iscancel<>0 union all select vochno from gltran where iscancel<>0").Rows.Count)
+
         said = Answer(Sub() f.cmdDel.PerformClick(), "Yes", "OK")
         Assert.AreEqual("Document Cancelled Seccessfully!", said(1))
         Assert.AreEqual("1 TESTER", Query("select concat(iscancel,' ',cancuser) from glmast").Rows(0)(0))
+        Dim cancelled = Date.ParseExact(CStr(Query("select cancdate from glmast").Rows(0)(0)), "yyyyMMdd HHmm", Nothing)
+        Assert.LessOrEqual(Math.Abs((Now - cancelled).TotalMinutes), 2)
         Assert.AreEqual(0, Query("select * from gltran where iscancel<>1").Rows.Count)
         Assert.AreEqual({"1"}, Query("select iscancel from gltranlink").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
 
@@ -132,6 +153,9 @@ Public Class VoucherScreenTests
         f.cmdNext.PerformClick()
         f.cmdNext.PerformClick()
         Assert.AreEqual("26120003", f.vochno.Text)
+        Dim linked = Open("BR", linkdoc:="26120002'")
+        linked.cmdNext.PerformClick()
+        Assert.AreEqual("26120003", linked.vochno.Text)
     End Sub
 
     <Test> Public Sub Print_OpensReportWithVoucherHtml()
@@ -176,6 +200,8 @@ Public Class VoucherScreenTests
         leave("1001")
         Assert.AreEqual("Main Bank Account", f.corrdesc.Text)
         Assert.AreEqual("150.00", f.closbal.Text)
+        leave("4'9")
+        Assert.AreEqual("Quoted Account", f.corrdesc.Text)
 
         Dim pick As Action(Of Form) = Sub(w As Form)
                        Dim g = w.Controls.OfType(Of DataGridView).Single
