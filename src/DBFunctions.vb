@@ -9,13 +9,18 @@ Public Module DBFunctions
     ''' <summary>The format of a date literal in SQL.</summary>
     Public sDtQuery As String = "yyyy-MM-dd"
 
+    ''' <summary>Binds args in order to @p0, @p1, ...</summary>
+    Private Sub BindArgs(ByVal cmd As MySqlCommand, ByVal args() As Object)
+        For i As Integer = 0 To args.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, args(i))
+        Next
+    End Sub
+
     ''' <summary>Runs a query; args are bound in order to @p0, @p1, ...</summary>
     Public Function getdata(ByVal sType As String, ByVal sDsn As String, ByVal sQuery As String, ByVal ParamArray args() As Object) As DataTable
         Dim dt As New DataTable
         Using cn As New MySqlConnection(sDsn), cmd As New MySqlCommand(sQuery, cn)
-            For i As Integer = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
+            BindArgs(cmd, args)
             Using da As New MySqlDataAdapter(cmd)
                 da.Fill(dt)
             End Using
@@ -35,9 +40,7 @@ Public Module DBFunctions
         Dim cn As MySqlConnection = If(tran Is Nothing, New MySqlConnection(sDsn), tran.Connection)
         Try
             Using cmd As New MySqlCommand(sQuery, cn, tran)
-                For i As Integer = 0 To args.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, args(i))
-                Next
+                BindArgs(cmd, args)
                 If tran Is Nothing Then cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
