@@ -280,7 +280,7 @@ Partial Public Class GLUpdtBR
                     vochno.Text = rwsel
                     ' The opened voucher is loaded for viewing, so grid editing stays off until
                     ' copy or add sets AddMode again.
-                    AddMode = VariantType.Empty
+                    AddMode = 0
                     TabControl1.SelectedTab = TabPage1
                     InitReco()
                 End If
@@ -358,11 +358,9 @@ Partial Public Class GLUpdtBR
         ' Only a voucher being viewed is turned into a new one. Its grid lines are kept while its
         ' number, date and audit fields are reset. If a voucher is already being added, only
         ' ActiForm runs.
-        If AddMode = VariantType.Empty Then
-            ' Null has the value 1, which passes the AddMode >= 1 checks in the grid handlers, so
-            ' the copied lines become editable.
-            AddMode = VariantType.Null
-            CurRec = VariantType.Empty
+        If AddMode = 0 Then
+            AddMode = 1
+            CurRec = 0
             ' A copied voucher is dated at the moment of copying, not with the source voucher's
             ' date.
             vochdate.Value = Now()

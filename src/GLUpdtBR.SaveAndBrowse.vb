@@ -47,7 +47,7 @@ Partial Public Class GLUpdtBR
             mQuery = mQuery & ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) <= 0 Then
-                CurRec = vbNull
+                CurRec = 1
             Else
                 MsgBox(mQuery & " - " & mErrMessage)
                 Exit Sub
@@ -248,7 +248,7 @@ Partial Public Class GLUpdtBR
             mCorrCode = Trim(corrcode.Text)
             mCurrDate = vochdate.Value
             AddMode = 0
-            CurRec = vbNull
+            CurRec = 1
             Call RefrForm()
             Call ActiForm()
         End If

@@ -36,17 +36,13 @@ Partial Public Class GLUpdtBR
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cmdCopy As System.Windows.Forms.ToolStripButton
 
-    ''' <summary>
-    ''' VariantType is an enumeration, so these fields hold its integral values rather than
-    ''' Variants. Each starts at the zero member until assigned.
-    ''' </summary>
-    Private ActiInit As VariantType
-    Private CurRec As VariantType
-    Private AddMode As VariantType
-    Private misErrors As VariantType
+    Private ActiInit As Integer
+    Private CurRec As Integer
+    Private AddMode As Integer
+    Private misErrors As Integer
     Private mQuery As String
-    Private MaxCode As VariantType
-    Private CurrCode As VariantType
+    Private MaxCode As Integer
+    Private CurrCode As Integer
     ''' <summary>
     ''' Starts at 0 until set.
     ''' </summary>
