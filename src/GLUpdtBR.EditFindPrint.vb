@@ -314,7 +314,7 @@ Partial Public Class GLUpdtBR
         Dim f2 As ShowHTMLRpt
         Dim htmlstring As String = ""
         ' Print and preview both build the same HTML and show it in a modal browser dialog.
-        htmlstring = ConvertToHtmlFile()
+        htmlstring = ConvertToHtml()
         Me.Cursor = Cursors.Default
         f2 = New ShowHTMLRpt
         With f2

@@ -11,7 +11,7 @@ Partial Public Class GLUpdtBR
     ''' Builds the voucher as one HTML string from the current form values and returns it without
     ''' writing anything to disk.
     ''' </summary>
-    Private Function ConvertToHtmlFile() As String
+    Private Function ConvertToHtml() As String
         Dim str As String = ""
         Dim html As StringBuilder = New StringBuilder
 
@@ -115,7 +115,7 @@ Partial Public Class GLUpdtBR
 
         ' Every grid row becomes one table row. With no rows, the table has only the header and
         ' the total row.
-        For jjj As Integer = 0 To DataGridView1.Rows.Count - 1
+        For nRow As Integer = 0 To DataGridView1.Rows.Count - 1
 
         ' The cell order must match the six header columns above. Changing one without the other
         ' shifts values under the wrong heading.
@@ -123,45 +123,45 @@ Partial Public Class GLUpdtBR
         html.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
         ' A DBNull cell gets a non-breaking space so the bordered cell still renders. Any other
         ' value is appended as its string form.
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("tranno").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("tranno").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("tranno").Value)
+            html.Append(DataGridView1.Rows(nRow).Cells("tranno").Value)
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("acctcode").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("acctcode").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("acctcode").Value)
+            html.Append(DataGridView1.Rows(nRow).Cells("acctcode").Value)
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("acctdesc").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("acctdesc").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("acctdesc").Value & ""))
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(nRow).Cells("acctdesc").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("refno").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("refno").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("refno").Value & ""))
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(nRow).Cells("refno").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("remarks").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("remarks").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(jjj).Cells("remarks").Value & ""))
+            html.Append(WebUtility.HtmlEncode(DataGridView1.Rows(nRow).Cells("remarks").Value & ""))
         End If
         html.Append("</td>")
         html.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
-        If IsDBNull(DataGridView1.Rows(jjj).Cells("amount").Value) = True Then
+        If IsDBNull(DataGridView1.Rows(nRow).Cells("amount").Value) = True Then
             html.Append("&nbsp;")
         Else
-            html.Append(DataGridView1.Rows(jjj).Cells("amount").Value)
+            html.Append(DataGridView1.Rows(nRow).Cells("amount").Value)
         End If
         html.Append("</td>")
         html.Append("</tr>")
@@ -214,7 +214,7 @@ Partial Public Class GLUpdtBR
         html.Append("</body>")
         html.Append("</html>")
 
-        ConvertToHtmlFile = html.ToString
+        ConvertToHtml = html.ToString
 
     End Function
 End Class

@@ -277,20 +277,20 @@ Partial Public Class GLUpdtBR
     Private Sub cmdPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrev.Click
         Me.TabControl1.SelectedTab = TabPage1
 
-        Dim dt As DataTable, mVanshNo As String = ""
+        Dim dt As DataTable, mVochNo As String = ""
         mQuery = "select max(vochno) as vochno From glmast Where brancode=" & Val(brancode.Text) & " and  " & _
                  "vochtype=@p0 and vochno<@p1 "
         dt = getdata(dsnCompType, dsnCompStr, mQuery, vochtype.Text, vochno.Text)
         If dt.Rows.Count <= 0 Then
             Exit Sub
         Else
-            mVanshNo = IIf(IsDBNull(dt.Rows(0)("vochno")), "", dt.Rows(0)("vochno"))
+            mVochNo = IIf(IsDBNull(dt.Rows(0)("vochno")), "", dt.Rows(0)("vochno"))
         End If
 
-        If Len(Trim(mVanshNo)) = 0 Then
+        If Len(Trim(mVochNo)) = 0 Then
             Exit Sub
         Else
-            vochno.Text = mVanshNo
+            vochno.Text = mVochNo
             AddMode = 0
             Call InitReco()
         End If
@@ -300,20 +300,20 @@ Partial Public Class GLUpdtBR
     Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNext.Click
         Me.TabControl1.SelectedTab = TabPage1
 
-        Dim dt As DataTable, mVanshNo As String = ""
+        Dim dt As DataTable, mVochNo As String = ""
         mQuery = "select min(vochno) as vochno From glmast Where brancode=" & Val(brancode.Text) & " and  " & _
                  "vochtype=@p0 and vochno>@p1 "
         dt = getdata(dsnCompType, dsnCompStr, mQuery, vochtype.Text, vochno.Text)
         If dt.Rows.Count <= 0 Then
             Exit Sub
         Else
-            mVanshNo = IIf(IsDBNull(dt.Rows(0)("vochno")), "", dt.Rows(0)("vochno"))
+            mVochNo = IIf(IsDBNull(dt.Rows(0)("vochno")), "", dt.Rows(0)("vochno"))
         End If
 
-        If Len(Trim(mVanshNo)) = 0 Then
+        If Len(Trim(mVochNo)) = 0 Then
             Exit Sub
         Else
-            vochno.Text = mVanshNo
+            vochno.Text = mVochNo
             AddMode = 0
             Call InitReco()
         End If

@@ -80,7 +80,7 @@ Partial Public Class GLUpdtBR
 
     End Function
 
-    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GLUpdtBR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim VersionNumber As String = ""
         Dim CurrAssembly As String

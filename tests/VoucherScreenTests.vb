@@ -163,7 +163,7 @@ Public Class VoucherScreenTests
         SaveNew(f, Dec1, "4001", "100", "4002", "25")
         Dim said = Answer(Sub() f.cmdPrnt.PerformClick(), "")
         Assert.AreEqual("ShowHTMLRpt", said(0))
-        Dim html = CStr(GetType(GLUpdtBR).GetMethod("ConvertToHtmlFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+        Dim html = CStr(GetType(GLUpdtBR).GetMethod("ConvertToHtml", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
         For Each part In {Company, "Bank Receipt Voucher", "BR - 26120001", "4001", "Sales Income", "4002", "line 2", "125.00"}
             StringAssert.Contains(part, html)
         Next
