@@ -71,7 +71,6 @@ Partial Public Class GLUpdtBR
                                     .ShowDialog()
                                     .Dispose()
                                 End With
-                                f2 = Nothing
                                 If SelectPickDate = True Then
                                     ' The picked date is stored as an eight-digit yyyyMMdd string,
                                     ' not as a date value.
@@ -221,7 +220,6 @@ Partial Public Class GLUpdtBR
         ' The newest vouchers come first, and the lines of each voucher stay in tranno order.
         mFindQuery = mFindQuery & "order by a.Vochdate desc,a.vochtype,a.vochno desc,b.tranno "
 
-        dtFindHelpData = New DataTable("FindHelpData")
         dtFindHelpData = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mFindQuery)
         FindGrid.DataSource = dtFindHelpData.DefaultView
 
@@ -308,7 +306,6 @@ Partial Public Class GLUpdtBR
     End Sub
 
     Private Sub RefrPrnt(ByVal destout As Integer)
-        TabControl1.SelectedTab = TabPage1
         TabControl1.SelectedTab = TabPage1
         Me.Cursor = Cursors.Default
         Dim f2 As ShowHTMLRpt

@@ -285,7 +285,6 @@ Partial Public Class GLUpdtBR
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.DefaultCellStyle.FormatProvider = ci
         col.DefaultCellStyle.Format = "N2"
-        col = Nothing
 
     End Sub
 

@@ -1,9 +1,6 @@
 Imports MySql.Data.MySqlClient
 Imports System.Text
 Imports System.Net
-Imports itextsharp.text
-Imports itextsharp.text.pdf
-Imports iTextSharp.text.html
 Partial Public Class GLUpdtBR
     Inherits System.Windows.Forms.Form
 
@@ -12,7 +9,6 @@ Partial Public Class GLUpdtBR
     ''' writing anything to disk.
     ''' </summary>
     Private Function ConvertToHtml() As String
-        Dim str As String = ""
         Dim html As StringBuilder = New StringBuilder
 
         html.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
@@ -183,7 +179,7 @@ Partial Public Class GLUpdtBR
         html.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         ' The caption comes from the form label, so renaming it on the form changes the printed
         ' voucher.
-        html.Append(txttotamount.Text.ToString)
+        html.Append(txttotamount.Text)
         html.Append("</td>")
         html.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
         ' The total is taken from the text box as shown. It is not summed from the grid rows here.

@@ -4,7 +4,6 @@ Partial Public Class GLUpdtBR
 
     Private Sub cmdsav_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         Call RefrTotal()
-        Dim mychqdate As String = Format(vochdate.Value, "yyyyMMdd")
         Dim multamt As Double
 
         misErrors = 0
@@ -57,7 +56,7 @@ Partial Public Class GLUpdtBR
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update glmast Set "
 
-            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, sDtQuery).ToString & "',"
+            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, sDtQuery) & "',"
             mQuery = mQuery & "corrcode=@p0,"
             mQuery = mQuery & "cheqno=@p1,"
             mQuery = mQuery & "cheqdate='" & Format(cheqdate.Value, sDtQuery) & "',"
@@ -117,7 +116,7 @@ Partial Public Class GLUpdtBR
                               "dramount,cramount,acctcorr," & _
                               "iscancel) "
                     myaddqry = myaddqry & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "','" & vochno.Text & "'," & mtranno & ","
-                    myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery).ToString & "',"
+                    myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery) & "',"
 
                     myaddqry = myaddqry & bind(DataGridView1.Rows(nRow).Cells("acctcode").Value) & ","
                     myaddqry = myaddqry & bind(Trim(Replace(DataGridView1.Rows(nRow).Cells("refno").Value, "'", ""))) & ","
@@ -160,7 +159,7 @@ Partial Public Class GLUpdtBR
                                "dramount,cramount,acctcorr," & _
                                "iscancel) "
                 myaddqry = myaddqry & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "','" & vochno.Text & "'," & mtranno & ","
-                myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery).ToString & "',"
+                myaddqry = myaddqry & "'" & Format(vochdate.Value, sDtQuery) & "',"
                 myaddqry = myaddqry & bind(corrcode.Text) & ","
                 myaddqry = myaddqry & "'" & vochno.Text & "',"
                 myaddqry = myaddqry & bind(Trim(Replace(mynarration, "'", ""))) & ","
@@ -365,7 +364,7 @@ Partial Public Class GLUpdtBR
     Private Sub BAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BAdd.Click
         On Error Resume Next
         With Me.DataGridView1
-            .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
+            .Rows.Add(New Object() {DataGridView1.Rows.Count + 1})
         End With
         On Error GoTo 0
         Me.DataGridView1.Focus()

@@ -1,9 +1,6 @@
 Imports MySql.Data.MySqlClient
 Imports VB = Microsoft.VisualBasic
 Imports System.Data.OleDb
-Imports iTextSharp.text
-Imports iTextSharp.text.pdf
-Imports iTextSharp.text.html
 Imports System.Math
 Imports System.Data.Sql
 Imports System.Data.SqlClient
@@ -28,7 +25,7 @@ Partial Public Class GLUpdtBR
 
             Case Keys.Enter
 
-                Select Case ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case ActiveControl.GetType.Name.ToUpper
 
                     Case "NumericUpDown".ToUpper
 
@@ -198,7 +195,6 @@ Partial Public Class GLUpdtBR
 
     Private Sub RefrForm()
         Dim dtbl As DataTable
-        Dim NewFormat As String
         Dim dtbldet As DataTable
 
         If AddMode = 0 Or AddMode = 1 And CurRec = 0 Then
@@ -278,8 +274,6 @@ Partial Public Class GLUpdtBR
                     End If
 
                     cheqdrwn.Text = IIf(IsDBNull(dtbl.Rows(0)("cheqdrwn")), "", dtbl.Rows(0)("cheqdrwn"))
-
-                    NewFormat = Format(dtbl.Rows(0)("vochdate"), "yyyyMMdd")
 
                     vochdate.Value = dtbl.Rows(0)("vochdate")
                 End If
@@ -434,7 +428,6 @@ Partial Public Class GLUpdtBR
         If AddMode = 0 Then
 
 
-            Dim NewFormat As String = Format(vochdate.Value, "yyyyMMdd")
             Dim iAns
             iAns = MsgBox("Are You Sure, Delete this document ?", vbYesNo, "Question")
 
