@@ -8,10 +8,7 @@ Partial Public Class GLUpdtBR
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Try/Finally makes the base Dispose run even when releasing the component list throws.
         Try
-            ' Components are released only on an explicit Dispose. The container can be Nothing
-            ' when the form has no components that need it.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
@@ -43,35 +40,18 @@ Partial Public Class GLUpdtBR
     Private mQuery As String
     Private MaxCode As Integer
     Private CurrCode As Integer
-    ''' <summary>
-    ''' Starts at 0 until set.
-    ''' </summary>
     Private mtranno As Integer
-    ''' <summary>
-    ''' Stays Nothing until a table is assigned, so reading it before then fails.
-    ''' </summary>
     Private dtFindHelpData As DataTable
     Private mFindQuery, mFindCond As String
     Private mErrMessage As String
-    ''' <summary>
-    ''' Defaults to Date.MinValue until assigned.
-    ''' </summary>
     Private mCurrDate As Date
     Private mCorrCode As String
 
-    ''' <summary>
-    ''' These permission flags default to False, so every action counts as not allowed until they
-    ''' are set.
-    ''' </summary>
     Private AlowAdd As Boolean
     Private AlowEdt As Boolean
     Private AlowDel As Boolean
     Private AlowPrnt As Boolean
 
-    ''' <summary>
-    ''' Starts as an empty string rather than Nothing, so it can be concatenated or trimmed before
-    ''' it is first assigned.
-    ''' </summary>
     Private sPCtrCode As String = ""
     ''' <summary>
     ''' A fixed culture, so number and date text built or parsed with it does not change with the
@@ -79,10 +59,6 @@ Partial Public Class GLUpdtBR
     ''' </summary>
     Private ci As CultureInfo = CultureInfo.CreateSpecificCulture("en-US")
 
-    ''' <summary>
-    ''' The controls above are Nothing until InitializeComponent runs, so it has to stay the first
-    ''' statement here.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
